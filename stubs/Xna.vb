@@ -100,12 +100,11 @@ End Namespace
 Namespace Microsoft.Xna.Framework.Content
     Public Class ContentManager
         Public RootDirectory As String = ""
-        Private ReadOnly Device As Graphics.GraphicsDevice
 
         Public Sub New(serviceProvider As IServiceProvider)
-            Dim Service = TryCast(serviceProvider.GetService(GetType(Graphics.IGraphicsDeviceService)), Graphics.IGraphicsDeviceService)
-            If Service Is Nothing Then Throw New InvalidOperationException("No IGraphicsDeviceService among the services.")
-            Device = Service.GraphicsDevice
+            If TypeOf serviceProvider.GetService(GetType(Graphics.IGraphicsDeviceService)) IsNot Graphics.IGraphicsDeviceService Then
+                Throw New InvalidOperationException("No IGraphicsDeviceService among the services.")
+            End If
         End Sub
 
         ' Reads the content's source picture, RootDirectory\name.png, from the program's own folder.

@@ -62,7 +62,7 @@ Public Class frmMain
             Map(x).Y = 50
         Next
 
-        ' GameLoop never returns, so the form must be shown before it starts.
+        ' GameLoop returns only once the form is closed, so the form must be shown before it starts.
         Me.Show()
 
         'Initialize Graphics
@@ -75,7 +75,7 @@ Public Class frmMain
 
     End Sub
     Private Sub GameLoop()
-        While True
+        While Not IsDisposed
 
             SBatch.Begin()
             Dim x As Integer
@@ -105,7 +105,7 @@ Public Class frmMain
 
             GDevice.Present()
 
-            ' Lets window messages run, since Load never returns.
+            ' Lets window messages run, since Load does not return while the loop runs.
             Application.DoEvents()
 
         End While

@@ -26,7 +26,7 @@ Public Class FrmMainTests
         Dim Game As Form = Nothing
         Dim UI As New Thread(Sub()
                                  Game = New frmMain()
-                                 Application.Run(Game)
+                                 Game.Show()
                              End Sub) With {.IsBackground = True}
         UI.SetApartmentState(ApartmentState.STA)
         UI.Start()
@@ -44,6 +44,8 @@ Public Class FrmMainTests
         For Each Beside As Point In {New Point(2, 7), New Point(4, 7), New Point(3, 6), New Point(3, 8)}
             Assert.Equal(Color.Green.ToArgb(), TileColour(Shot, Beside.X, Beside.Y))
         Next
+        Game.Invoke(Sub() Game.Close())
+        Assert.True(UI.Join(10000))
     End Sub
 
     <Fact>

@@ -41,17 +41,17 @@ Public Class frmMain
         Dim x As Integer
         Dim y As Integer
 
-        P(1).Map = 1
+        P(MyIndex).Map = 1
 
         For x = 0 To 50
             For y = 0 To 50
-                Tile(1, x, y, 0).X = 0
-                Tile(1, x, y, 0).Y = 0
+                Tile(1, x, y, LAYER_GROUND).X = 0
+                Tile(1, x, y, LAYER_GROUND).Y = 0
 
                 ' Only tile (3,7) of the overlay layer gets sheet column 7; every other tile stays
                 ' at 0,0.
-                Tile(1, 3, 7, 1).X = 7
-                Tile(1, 3, 7, 1).Y = 0
+                Tile(1, 3, 7, LAYER_MASK).X = 7
+                Tile(1, 3, 7, LAYER_MASK).Y = 0
             Next
         Next
 
@@ -85,7 +85,7 @@ Public Class frmMain
             For x = 0 To Map(P(MyIndex).Map).X
                 For y = 0 To Map(P(MyIndex).Map).Y
                     ' Tile X and Y are sheet grid cells; X = 7 reads source pixels 224 to 255.
-                    SBatch.Draw(test, New Microsoft.Xna.Framework.Rectangle(x * 32, y * 32, 32, 32), New Microsoft.Xna.Framework.Rectangle(Tile(P(MyIndex).Map, x, y, 0).X * 32, Tile(P(MyIndex).Map, x, y, 0).Y * 32, 32, 32), Microsoft.Xna.Framework.Color.White)
+                    SBatch.Draw(test, New Microsoft.Xna.Framework.Rectangle(x * 32, y * 32, 32, 32), New Microsoft.Xna.Framework.Rectangle(Tile(P(MyIndex).Map, x, y, LAYER_GROUND).X * 32, Tile(P(MyIndex).Map, x, y, LAYER_GROUND).Y * 32, 32, 32), Microsoft.Xna.Framework.Color.White)
                 Next
             Next
 
@@ -97,7 +97,7 @@ Public Class frmMain
 
             For x = 0 To Map(P(MyIndex).Map).X
                 For y = 0 To Map(P(MyIndex).Map).Y
-                    SBatch.Draw(test, New Microsoft.Xna.Framework.Rectangle(x * 32, y * 32, 32, 32), New Microsoft.Xna.Framework.Rectangle(Tile(P(MyIndex).Map, x, y, 1).X * 32, Tile(P(MyIndex).Map, x, y, 1).Y * 32, 32, 32), Microsoft.Xna.Framework.Color.White)
+                    SBatch.Draw(test, New Microsoft.Xna.Framework.Rectangle(x * 32, y * 32, 32, 32), New Microsoft.Xna.Framework.Rectangle(Tile(P(MyIndex).Map, x, y, LAYER_MASK).X * 32, Tile(P(MyIndex).Map, x, y, LAYER_MASK).Y * 32, 32, 32), Microsoft.Xna.Framework.Color.White)
                 Next
             Next
 

@@ -41,7 +41,7 @@ Module modStructures
 
 
     ' Map              
-    Public Tile(MAX_MAPS, MAX_X, MAX_Y, 2) As TileRec
+    Public Tile(MAX_MAPS, MAX_X, MAX_Y, MAX_LAYERS) As TileRec
     Public Map(MAX_MAPS) As MapRec
 
     Public P(MAX_PLAYERS) As PlayerRec

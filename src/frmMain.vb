@@ -3,7 +3,7 @@ Public Class frmMain
 
     Public GDevice As GraphicsDevice
     Public OurContent As clsContent.GameContent
-    Public test As Texture2D
+    Public Tileset As Texture2D
     Public SBatch As SpriteBatch
 
     Public Function InitalizeGraphics(ByRef Surface As PictureBox) As Boolean
@@ -33,7 +33,7 @@ Public Class frmMain
         End Try
     End Function
     Public Sub LoadGraphics()
-        test = OurContent.Content.Load(Of Texture2D)("2")
+        Tileset = OurContent.Content.Load(Of Texture2D)("2")
 
     End Sub
 
@@ -85,7 +85,7 @@ Public Class frmMain
             For x = 0 To Map(P(MyIndex).Map).X
                 For y = 0 To Map(P(MyIndex).Map).Y
                     ' Tile X and Y are sheet grid cells; X = 7 reads source pixels 224 to 255.
-                    SBatch.Draw(test, New Microsoft.Xna.Framework.Rectangle(x * 32, y * 32, 32, 32), New Microsoft.Xna.Framework.Rectangle(Tile(P(MyIndex).Map, x, y, LAYER_GROUND).X * 32, Tile(P(MyIndex).Map, x, y, LAYER_GROUND).Y * 32, 32, 32), Microsoft.Xna.Framework.Color.White)
+                    SBatch.Draw(Tileset, New Microsoft.Xna.Framework.Rectangle(x * 32, y * 32, 32, 32), New Microsoft.Xna.Framework.Rectangle(Tile(P(MyIndex).Map, x, y, LAYER_GROUND).X * 32, Tile(P(MyIndex).Map, x, y, LAYER_GROUND).Y * 32, 32, 32), Microsoft.Xna.Framework.Color.White)
                 Next
             Next
 
@@ -97,7 +97,7 @@ Public Class frmMain
 
             For x = 0 To Map(P(MyIndex).Map).X
                 For y = 0 To Map(P(MyIndex).Map).Y
-                    SBatch.Draw(test, New Microsoft.Xna.Framework.Rectangle(x * 32, y * 32, 32, 32), New Microsoft.Xna.Framework.Rectangle(Tile(P(MyIndex).Map, x, y, LAYER_MASK).X * 32, Tile(P(MyIndex).Map, x, y, LAYER_MASK).Y * 32, 32, 32), Microsoft.Xna.Framework.Color.White)
+                    SBatch.Draw(Tileset, New Microsoft.Xna.Framework.Rectangle(x * 32, y * 32, 32, 32), New Microsoft.Xna.Framework.Rectangle(Tile(P(MyIndex).Map, x, y, LAYER_MASK).X * 32, Tile(P(MyIndex).Map, x, y, LAYER_MASK).Y * 32, 32, 32), Microsoft.Xna.Framework.Color.White)
                 Next
             Next
 
